@@ -63,31 +63,21 @@ Public Class AutomobileNumberTests
         Assert.Equal({"12", "ب", "345", "6"}, {Plate.Part1, Plate.Part2, Plate.Part3, Plate.Part4})
     End Sub
 
+    Private Shared Function Handled(ByVal KeyFilter As KeyPressEventHandler, ByVal Key As Char) As Boolean
+        Dim e As New KeyPressEventArgs(Key)
+        KeyFilter(Nothing, e)
+        Return e.Handled
+    End Function
+
     <Fact>
     Public Sub KeyFiltersPassTheirCharactersAndBackspaceAndEscape()
         Dim Digits As KeyPressEventHandler() = {AddressOf Plate.TextBox12_KeyPress, AddressOf Plate.TextBox10_KeyPress, AddressOf Plate.TextBox9_KeyPress}
         For Each KeyFilter In Digits
-            For Each ch In "0123456789" & ChrW(8) & ChrW(27)
-                Dim e As New KeyPressEventArgs(ch)
-                KeyFilter(Nothing, e)
-                Assert.False(e.Handled)
-            Next
-            For Each ch In "a/:ب٣"
-                Dim e As New KeyPressEventArgs(ch)
-                KeyFilter(Nothing, e)
-                Assert.True(e.Handled)
-            Next
+            Assert.All("0123456789" & ChrW(8) & ChrW(27), Sub(ch) Assert.False(Handled(KeyFilter, ch)))
+            Assert.All("a/:ب٣", Sub(ch) Assert.True(Handled(KeyFilter, ch)))
         Next
-        For Each ch In "ابتجدسصطعقلمنوهيی" & ChrW(8) & ChrW(27)
-            Dim e As New KeyPressEventArgs(ch)
-            Plate.TextBox11_KeyPress(Nothing, e)
-            Assert.False(e.Handled)
-        Next
-        For Each ch In "پ1a"
-            Dim e As New KeyPressEventArgs(ch)
-            Plate.TextBox11_KeyPress(Nothing, e)
-            Assert.True(e.Handled)
-        Next
+        Assert.All("ابتجدسصطعقلمنوهيی" & ChrW(8) & ChrW(27), Sub(ch) Assert.False(Handled(AddressOf Plate.TextBox11_KeyPress, ch)))
+        Assert.All("پ1a", Sub(ch) Assert.True(Handled(AddressOf Plate.TextBox11_KeyPress, ch)))
     End Sub
 
     <Fact>
