@@ -92,9 +92,9 @@ Public Class AutomobileNumber
         End If
     End Sub
     Private Sub TextBox11_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPart2.GotFocus
-        ' This overwrites txtPart2 on every focus. When the text actually changes, TextChanged
-        ' moves focus straight on to txtPart3, so Backspace from an empty txtPart3 bounces back.
-        If (_PlateMode = 1 Or _PlateMode = 2) And _AutoInsert = True Then txtPart2.Text = "ع"
+        ' This fills an empty txtPart2 on focus, and TextChanged then moves focus straight on to
+        ' txtPart3. A letter already there is kept, and focus stays.
+        If (_PlateMode = 1 Or _PlateMode = 2) And _AutoInsert = True And txtPart2.Text = "" Then txtPart2.Text = "ع"
         ' Mode 3 has no letter, so txtPart2 is skipped whenever it gets focus.
         If _PlateMode = 3 Then
             txtPart3.Focus()

@@ -189,9 +189,16 @@ Public Class AutomobileNumberTests
         Plate.doFocus()
         Type(Plate.txtPart1, "12")
         Assert.Equal("txtPart3", Focused)
+        Assert.Equal("ع", Plate.Part2)
+        ' A letter the user chose instead is kept when focus comes back to box 2.
+        Press(Plate.txtPart3, Keys.Back)
+        Type(Plate.txtPart2, "ب")
+        Press(Plate.txtPart3, Keys.Back)
+        Assert.Equal("txtPart2", Focused)
+        Press(Plate.txtPart2, Keys.Enter)
         Type(Plate.txtPart3, "345")
         Assert.Equal(1, Searches)
-        Assert.Equal("345ع12", Plate.getNumber())
+        Assert.Equal("345ب12", Plate.getNumber())
     End Sub
 
     <Fact>
