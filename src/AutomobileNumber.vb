@@ -5,8 +5,6 @@ Public Class AutomobileNumber
         'PlateMode:1
         'AutoInsert:0
         Dim RowsOfFile() As String
-        ' SP is just True, used as a Case label for the Boolean below.
-        Dim SP As Boolean = True
         Dim CategoryObject As New cCommonLayer
         Try
             'get directury path by same programm 
@@ -32,7 +30,7 @@ Public Class AutomobileNumber
             Select Case _AutoInsert
                 Case False
                     CMenu4.Checked = False
-                Case SP
+                Case True
                     CMenu4.Checked = True
             End Select
         Catch
