@@ -5,13 +5,13 @@ Public Class AutomobileNumber
         'PlateMode:1
         'AutoInsert:0
         Dim RowsOfFile() As String
-        Dim CategoryObject As New cCommonLayer
+        Dim CommonLayer As New cCommonLayer
         Try
             'get directury path by same programm 
             Dim Path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
             ' Only the text after the colon on the first two rows is read. Key names are not
             ' checked, so PlateMode must come first and AutoInsert second.
-            RowsOfFile = CategoryObject.ReadFromFile(Path & "\AutomobileNumber.INI").Split(vbCrLf)
+            RowsOfFile = CommonLayer.ReadFromFile(Path & "\AutomobileNumber.INI").Split(vbCrLf)
             ' A short file or a row without a colon throws here. The Catch then writes the current
             ' values out as a fresh file.
             _PlateMode = Val(RowsOfFile(0).Split(":")(1))
@@ -38,10 +38,10 @@ Public Class AutomobileNumber
         End Try
     End Sub
     Public Sub Savesetting()
-        Dim CategoryObject As New cCommonLayer
+        Dim CommonLayer As New cCommonLayer
         Dim Path As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
         ' The Boolean is written as a number so that loadsetting's Val can parse it back.
-        CategoryObject.WriteToFile(Path & "\AutomobileNumber.INI", "PlateMode:" & _PlateMode.ToString & vbCrLf & "AutoInsert:" & Val(_AutoInsert).ToString)
+        CommonLayer.WriteToFile(Path & "\AutomobileNumber.INI", "PlateMode:" & _PlateMode.ToString & vbCrLf & "AutoInsert:" & Val(_AutoInsert).ToString)
     End Sub
     Public Function getNumber(ByVal NumPart1 As String, ByVal NumPart2 As String, ByVal NumPart3 As String, ByVal NumPart4 As String) As String
         Dim Number As String = ""
