@@ -242,7 +242,7 @@ Public Class AutomobileNumber
         Savesetting()
     End Sub
 
-    Private Sub CMenue4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMenu4.Click
+    Private Sub CMenu4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMenu4.Click
         ' CMenu4 has no CheckOnClick, so the toggle is done by hand.
         CMenu4.Checked = Not CMenu4.Checked
         _AutoInsert = CMenu4.Checked
