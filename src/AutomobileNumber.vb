@@ -61,8 +61,7 @@ Public Class AutomobileNumber
     End Function
     Public Function getNumber() As String
         'xx#x xx#
-        Dim Number As String = getNumber(Trim(txtPart1.Text), Trim(txtPart2.Text), Trim(txtPart3.Text), Trim(txtPart4.Text))
-        Return Number
+        Return getNumber(Trim(txtPart1.Text), Trim(txtPart2.Text), Trim(txtPart3.Text), Trim(txtPart4.Text))
     End Function
     Public Sub doFocus()
         txtPart1.Focus()
