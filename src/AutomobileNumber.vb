@@ -117,11 +117,11 @@ Public Class AutomobileNumber
         End If
     End Sub
     Public Sub TextBox12_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPart1.KeyPress
-        ' Keys.Back and Keys.Escape equal the character codes 8 and 27. Apart from those, only
-        ' ASCII digits 0 to 9 get through.
+        ' Keys.Back, Keys.Escape, Keys.D0 and Keys.D9 equal the character codes of Backspace,
+        ' Escape, 0 and 9. Apart from Backspace and Escape, only ASCII digits 0 to 9 get through.
         If Not Asc(e.KeyChar) = Keys.Back Then
             If Not Asc(e.KeyChar) = Keys.Escape Then
-                If Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57 Then
+                If Asc(e.KeyChar) < Keys.D0 Or Asc(e.KeyChar) > Keys.D9 Then
                     e.Handled = True
                 End If
             End If
@@ -130,7 +130,7 @@ Public Class AutomobileNumber
     Public Sub TextBox10_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPart3.KeyPress
         If Not Asc(e.KeyChar) = Keys.Back Then
             If Not Asc(e.KeyChar) = Keys.Escape Then
-                If Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57 Then
+                If Asc(e.KeyChar) < Keys.D0 Or Asc(e.KeyChar) > Keys.D9 Then
                     e.Handled = True
                 End If
             End If
@@ -139,7 +139,7 @@ Public Class AutomobileNumber
     Public Sub TextBox9_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPart4.KeyPress
         If Not Asc(e.KeyChar) = Keys.Back Then
             If Not Asc(e.KeyChar) = Keys.Escape Then
-                If Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57 Then
+                If Asc(e.KeyChar) < Keys.D0 Or Asc(e.KeyChar) > Keys.D9 Then
                     e.Handled = True
                 End If
             End If
